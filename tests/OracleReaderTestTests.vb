@@ -1,25 +1,22 @@
 ' The form's jobs, through its buttons, against the stand-in database that stubs/start-db runs.
 Public Class OracleReaderTestTests
-    Private Shared Function Connected(password As String) As OracleReaderTest
+    Private Shared Function Filled(password As String) As OracleReaderTest
         Dim form As New OracleReaderTest()
         form.Show()
         form.Server_TextBox.Text = "127.0.0.1"
         form.User_TextBox.Text = "scott"
         form.Password_TextBox.Text = password
+        Return form
+    End Function
+
+    Private Shared Function Connected() As OracleReaderTest
+        Dim form = Filled("tiger")
         form.Connection_Button.PerformClick()
         Return form
     End Function
 
-    <Fact>
-    Public Sub ConnectEnablesBothTimings()
-        Using form = Connected("tiger")
-            Assert.True(form.Sql_Button.Enabled)
-            Assert.True(form.dotNet_Button.Enabled)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub WrongPasswordShowsTheRefusalAndLeavesBothDisabled()
+    ' Clicks the button, closes the message box that it shows and returns the box's caption.
+    Private Shared Function CaptionOfTheBoxShownBy(button As Button) As String
         Dim shown As String = Nothing
         Using closer As New Timer With {.Interval = 100}
             AddHandler closer.Tick,
@@ -28,17 +25,36 @@ Public Class OracleReaderTestTests
                     If box IsNot Nothing Then shown = box.Text : box.Close()
                 End Sub
             closer.Start()
-            Using form = Connected("wrong")
-                Assert.Equal("AlrelioSampleWinDev0612", shown)
-                Assert.False(form.Sql_Button.Enabled)
-                Assert.False(form.dotNet_Button.Enabled)
-            End Using
+            button.PerformClick()
+        End Using
+        Return shown
+    End Function
+
+    <Fact>
+    Public Sub ConnectEnablesBothTimingsAndASecondConnectIsRefused()
+        Using form = Connected()
+            Assert.True(form.Sql_Button.Enabled)
+            Assert.True(form.dotNet_Button.Enabled)
+            Assert.Equal("AlrelioSampleWinDev0612", CaptionOfTheBoxShownBy(form.Connection_Button))
+            Assert.True(form.Sql_Button.Enabled)
         End Using
     End Sub
 
     <Fact>
-    Public Sub SqlShowsItsElapsedTime()
-        Using form = Connected("tiger")
+    Public Sub WrongPasswordShowsTheRefusalAndLeavesBothDisabled()
+        Using form = Filled("wrong")
+            Assert.Equal("AlrelioSampleWinDev0612", CaptionOfTheBoxShownBy(form.Connection_Button))
+            Assert.False(form.Sql_Button.Enabled)
+            Assert.False(form.dotNet_Button.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SqlShowsItsElapsedTimeAndRefusesAnEmptyCount()
+        Using form = Connected()
+            form.Count_TextBox.Text = ""
+            Assert.Equal("AlrelioSampleWinDev0612", CaptionOfTheBoxShownBy(form.Sql_Button))
+            Assert.Equal("SQL", form.Sql_Label.Text)
             form.Count_TextBox.Text = "2"
             form.Sql_Button.PerformClick()
             Assert.True(TimeSpan.TryParse(form.Sql_Label.Text, Nothing))
@@ -46,8 +62,11 @@ Public Class OracleReaderTestTests
     End Sub
 
     <Fact>
-    Public Sub StoredProcedureShowsItsElapsedTime()
-        Using form = Connected("tiger")
+    Public Sub StoredProcedureShowsItsElapsedTimeAndRefusesAnEmptyCount()
+        Using form = Connected()
+            form.Count_TextBox.Text = ""
+            Assert.Equal("AlrelioSampleWinDev0612", CaptionOfTheBoxShownBy(form.dotNet_Button))
+            Assert.Equal(".NETストアド", form.dotNet_Label.Text)
             form.Count_TextBox.Text = "2"
             form.dotNet_Button.PerformClick()
             Assert.True(TimeSpan.TryParse(form.dotNet_Label.Text, Nothing))

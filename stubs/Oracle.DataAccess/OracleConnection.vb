@@ -2,7 +2,15 @@
 Public Class OracleConnection
     Friend ReadOnly Connection As New MySqlConnection()
 
+    ' As in Oracle, the string can't be changed while the connection is open.
     Public Property ConnectionString As String
+        Get
+            Return Connection.ConnectionString
+        End Get
+        Set(value As String)
+            Connection.ConnectionString = value
+        End Set
+    End Property
 
     Public Sub Open()
         Dim builder As New MySqlConnectionStringBuilder(ConnectionString)
